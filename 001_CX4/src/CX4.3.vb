@@ -677,7 +677,7 @@ Partial Public Class CX4
         End With
         myfile = OpenFileDialog1.FileName
         SplitFileName(myfile)
-        ' An empty FileName means the chosen path had no backslash, and the table fields are then
+        ' An empty FileName means the chosen path had no backslash or slash, and the table fields are then
         ' left unchanged.
         If FileName <> "" Then
             TablesPath = FilePath
@@ -694,17 +694,17 @@ Partial Public Class CX4
     Private Sub SplitFileName(ByVal myfile)
         Dim k As Integer
         Dim l As Integer
-        ' k ends as the 1-based position of the last backslash, or 0 if there is none.
+        ' k ends as the 1-based position of the last backslash or slash, or 0 if there is none.
         For i = 1 To myfile.Length
-            If Mid(myfile, i, 1) = "\" Then
+            If Mid(myfile, i, 1) = "\" Or Mid(myfile, i, 1) = "/" Then
                 k = i
             End If
         Next i
-        ' FilePath keeps the trailing backslash and is empty when k is 0. For "C:\data\in.txt", k
+        ' FilePath keeps the trailing separator and is empty when k is 0. For "C:\data\in.txt", k
         ' is 8 and FilePath is "C:\data\".
         FilePath = Mid(myfile, 1, k)
         If k <> 0 Then
-            ' l ends as the last dot at or after the last backslash, so dots in folder names are
+            ' l ends as the last dot at or after the last separator, so dots in folder names are
             ' ignored. In a name such as "a.b.txt", FileName is "a.b".
             For i = k To myfile.Length
                 If Mid(myfile, i, 1) = "." Then
@@ -723,7 +723,7 @@ Partial Public Class CX4
                 FileType = ""
             End If
         Else
-            ' Without a backslash nothing is taken as a name, and callers treat an empty FileName
+            ' Without a separator nothing is taken as a name, and callers treat an empty FileName
             ' as no usable path.
             FileName = ""
             FileType = ""

@@ -190,7 +190,7 @@ Partial Public Class CX4
 
 	'-----------------------------------
 	Public Sub LoadBlock()  ''' load block conv table from file 
-		CurTablePos = 0
+		CurTablePos = 0 : CurTableLine = 1
 		If Dir(CurTableFile) = "" Then
 			CurTblLd = False : Exit Sub
 		End If

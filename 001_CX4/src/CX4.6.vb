@@ -135,11 +135,11 @@ Partial Public Class CX4
                                         i += 1
                                     Loop
                                 Else
+                                    k += 1
+                                    x = TabX(TabXIdxArr(j) + k)
                                     Do
-                                        If y = Cod Then GoTo NoTabMatch
-                                        k += 1
-                                        x = TabX(TabXIdxArr(j) + k)
                                         y = BufX(i)
+                                        If y = Cod Then GoTo NoTabMatch
                                         If (x And TypTab(y)) <> 0 Then Exit Do
                                         JkrBuf(m) = y : m += 1
                                         i += 1
