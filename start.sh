@@ -19,6 +19,7 @@ fi
 export MONO_IOMAP=all
 exe="$(dirname "$project")/bin/Release/net48/$program.exe"
 if [ "$program" = CXSetup ]; then
+    source "$top/stubs/env.sh"
     cd "${1:-.}"
     exec mono "$exe"
 fi

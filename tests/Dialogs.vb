@@ -1,6 +1,6 @@
 ''' <summary>
-''' Answers the file dialogs that an action opens as a user would: types the path into the
-''' dialog's name box and presses its Open or Save button.
+''' Answers the dialogs that an action opens as a user would: types the path, if any, into the
+''' dialog's name box and presses its Open, Save or OK button.
 ''' </summary>
 Friend Module Dialogs
 
@@ -11,8 +11,8 @@ Friend Module Dialogs
                     Dim dialog As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible And f.GetType().FullName.Contains("DialogForm"))
                     If dialog Is Nothing Then Exit Sub
                     Dim controls As List(Of Control) = AllControls(dialog)
-                    controls.Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = path
-                    CType(controls.First(Function(c) c.Text = "Open" Or c.Text = "Save"), Button).PerformClick()
+                    If path IsNot Nothing Then controls.Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = path
+                    CType(controls.First(Function(c) {"Open", "Save", "OK"}.Contains(c.Text)), Button).PerformClick()
                 End Sub
             t.Start()
             action()

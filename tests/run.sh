@@ -12,7 +12,10 @@ if [ -z "${DISPLAY:-}" ]; then
     sleep 1
 fi
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+source stubs/env.sh
 export MONO_IOMAP=all
+# The wizard installs into the user's folders and registry: the tests get a home of their own.
+export HOME=$(mktemp -d)
 status=0
 mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     "$PWD/tests/bin/Release/net48/Tests.dll" -noshadow -parallel none | tee /tmp/cx-tests.log || status=$?

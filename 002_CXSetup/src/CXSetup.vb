@@ -37,7 +37,8 @@ Public Class CXSetup
     Private FontPath As String = "fonts\"
     Private StdSourcePath As String = "cxfw\"
     Private CuSourcePath As String = "cust\"
-    Private DestinPath As String = "C:\cxfw\"
+    ' GetFullPath leaves "C:\cxfw\" as it is on Windows and makes it absolute where C: is a folder.
+    Private DestinPath As String = Path.GetFullPath("C:\cxfw\")
     Private xf As String = ""
     ''' <summary>
     ''' InstallLog and LoadLog build up the step-by-step log that BtnShow displays.
@@ -192,7 +193,8 @@ Public Class CXSetup
         SOSVersion.Text = OSVersion
 
         GetCurPath()
-        LSPath.Text = BasePath + StdSourcePath
+        StdSourcePath = BasePath + StdSourcePath
+        LSPath.Text = StdSourcePath
         LDpath.Text = DestinPath
         LMessage.Text = "CX installation - Välj alternativ Standard, Anpassad eller Avinstallera"
         RBInstall.Checked = True
@@ -284,6 +286,7 @@ Public Class CXSetup
                         ProgressBar1.Value = 30
                         LoadStartFiles()
                         ProgressBar1.Value = 40
+                        LoadQuickFiles()
                         ProgressBar1.Value = 45
                         LoadCuFiles()
                         ProgressBar1.Value = 50
@@ -604,8 +607,8 @@ Public Class CXSetup
     ''' </summary>
     Private Sub LoadStdFiles()
         LoadLog = LoadLog + "Standardfiler..."
-        If My.Computer.FileSystem.DirectoryExists(BasePath + StdSourcePath) = True Then
-            My.Computer.FileSystem.CopyDirectory(BasePath + StdSourcePath, DestinPath, True)
+        If My.Computer.FileSystem.DirectoryExists(StdSourcePath) = True Then
+            My.Computer.FileSystem.CopyDirectory(StdSourcePath, DestinPath, True)
 
             LoadLog = LoadLog + "OK" + CrLf
         Else
@@ -690,10 +693,10 @@ Public Class CXSetup
         LoadLog = LoadLog + "CXFW Program..."
         ' Only the source folder is checked, so a missing cxfw.dot inside it makes CopyFile fail
         ' rather than being logged.
-        If My.Computer.FileSystem.DirectoryExists(BasePath + StdSourcePath) = True Then
+        If My.Computer.FileSystem.DirectoryExists(StdSourcePath) = True Then
             ' Word loads templates found in its startup folder as global templates when it starts,
             ' so the program is placed there.
-            My.Computer.FileSystem.CopyFile(BasePath + StdSourcePath + "cxfw.dot", WordStartUpPath + "\cxfw.dot", True)
+            My.Computer.FileSystem.CopyFile(StdSourcePath + "cxfw.dot", WordStartUpPath + "\cxfw.dot", True)
 
             LoadLog = LoadLog + "OK" + CrLf
         Else
@@ -705,8 +708,8 @@ Public Class CXSetup
 
     Private Sub LoadStartFiles()
         LoadLog = LoadLog + "Startmallar..."
-        If My.Computer.FileSystem.DirectoryExists(BasePath + StdSourcePath) = True Then
-            My.Computer.FileSystem.CopyDirectory(BasePath + StdSourcePath + "start\", WordNormalTemplPath + "\cx\", True)
+        If My.Computer.FileSystem.DirectoryExists(StdSourcePath) = True Then
+            My.Computer.FileSystem.CopyDirectory(StdSourcePath + "start\", WordNormalTemplPath + "\cx\", True)
 
             LoadLog = LoadLog + "OK" + CrLf
         Else
@@ -719,8 +722,8 @@ Public Class CXSetup
         ' Quick Styles exist only from Word 2007 (12) onward.
         If Val(WordVersion) > 11 Then
             LoadLog = LoadLog + "Quick Styles..."
-            If My.Computer.FileSystem.DirectoryExists(BasePath + StdSourcePath) = True Then
-                My.Computer.FileSystem.CopyFile(BasePath + StdSourcePath + "dot\punkt.dotx", MSPath + QSPath + "punkt.dotx", True)
+            If My.Computer.FileSystem.DirectoryExists(StdSourcePath) = True Then
+                My.Computer.FileSystem.CopyFile(StdSourcePath + "dot\punkt.dotx", MSPath + QSPath + "punkt.dotx", True)
 
 
                 LoadLog = LoadLog + "OK" + CrLf
@@ -1075,7 +1078,8 @@ Public Class CXSetup
 
     Private Sub SourceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SourceToolStripMenuItem.Click
         FolderBrowserDialog1.ShowDialog()
-        StdSourcePath = FolderBrowserDialog1.SelectedPath
+        StdSourcePath = FolderBrowserDialog1.SelectedPath + "\"
+        LSPath.Text = StdSourcePath
     End Sub
 
     Private Sub AboutCXToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutCXToolStripMenuItem.Click

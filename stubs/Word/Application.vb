@@ -1,9 +1,9 @@
 ' Stand-in for Microsoft Word's automation object (Word.Application), which is a host program
 ' that cannot be had here. It holds only what CXSetup's GetWordParam reads: the version, Word's
 ' per-user STARTUP and Templates folders under the user's application-data folder (created as an
-' installed Word has them), the active printer, and Quit. The environment variable
-' CXSETUP_WORD_VERSION chooses another version than 16.0.
-Imports System.Drawing.Printing
+' installed Word has them), the active printer (CUPS's default destination), and Quit. The
+' environment variable CXSETUP_WORD_VERSION chooses another version than 16.0.
+Imports System.Diagnostics
 Imports System.IO
 
 Public Class Application
@@ -36,7 +36,9 @@ Public Class Application
     ''' <summary>The system's default printer, as Word starts with it.</summary>
     Public ReadOnly Property ActivePrinter As String
         Get
-            Return New PrinterSettings().PrinterName
+            Dim lpstat As New ProcessStartInfo("lpstat", "-d") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+            Dim answer As String = Process.Start(lpstat).StandardOutput.ReadToEnd()
+            Return If(answer.StartsWith("system default destination: "), answer.Substring(28).Trim(), "")
         End Get
     End Property
 
