@@ -38,7 +38,7 @@ Public Class CXSetup
     Private StdSourcePath As String = "cxfw\"
     Private CuSourcePath As String = "cust\"
     ' GetFullPath leaves "C:\cxfw\" as it is on Windows and makes it absolute where C: is a folder.
-    Private DestinPath As String = Path.GetFullPath("C:\cxfw\")
+    Private DestinPath As String = Path.GetFullPath("C:\cxfw") + "\"
     Private xf As String = ""
     ''' <summary>
     ''' InstallLog and LoadLog build up the step-by-step log that BtnShow displays.

@@ -55,7 +55,7 @@ Namespace My.Resources
         End Property
         
         '''<summary>
-        '''  Looks up a localized string similar to Avinstallation tar bort CX, dess mallar och skrivare. Tryck Nästa för att fortsätta, annars Avbryt!.
+        '''  Looks up a localized string similar to Avinstallation tar bort CX, mallar och skrivare. Tryck Nästa, annars Avbryt!.
         '''</summary>
         Friend ReadOnly Property UnInstMsg1() As String
             Get
