@@ -5,7 +5,7 @@
 set -euo pipefail
 top=$(cd "$(dirname "$0")" && pwd)
 program=$1; shift
-command -v mono >/dev/null && command -v Xvfb >/dev/null || bash "$top/install.sh"
+bash "$top/install.sh"
 project=$(ls "$top"/0*_"$program"/src/"$program".vbproj)
 dotnet build "$project" -c Release -nologo -v quiet >/dev/null
 if [ -z "${DISPLAY:-}" ]; then

@@ -7,7 +7,8 @@ Imports System.Drawing.Printing
 Public Class CXSetupTests
     Implements IDisposable
 
-    Private Shared ReadOnly Word As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Microsoft")
+    Private Shared ReadOnly AppData As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+    Private Shared ReadOnly Word As String = Path.Combine(AppData, "Microsoft")
     Private Const RegistryKey As String = "HKEY_CURRENT_USER\Software\ValdaVia\CXFW\cxsetup"
     Private ReadOnly Media As String = Path.Combine(Path.GetTempPath(), "cxsetup-media")
     Private Form As CXSetup.CXSetup
@@ -246,7 +247,7 @@ Public Class CXSetupTests
         Start()
         NextStep(2)
         Form.BtnShow.PerformClick()
-        Assert.Contains("CXFW.dot (Programmet): " & Path.Combine(Word.Replace("/Microsoft", ""), "") & "\Microsoft\Word\STARTUP", Form.TextBox1.Text)
+        Assert.Contains("CXFW.dot (Programmet): " & AppData & "\Microsoft\Word\STARTUP", Form.TextBox1.Text)
         Assert.Contains("Installationsinfo" & vbCrLf & "CXFW Program...OK" & vbCrLf & "Standardfiler...OK", Form.TextBox1.Text)
     End Sub
 

@@ -677,7 +677,7 @@ Partial Public Class CX4
         End With
         myfile = OpenFileDialog1.FileName
         SplitFileName(myfile)
-        ' An empty FileName means the chosen path had no backslash or slash, and the table fields are then
+        ' An empty FileName means the chosen path had no separator, and the table fields are then
         ' left unchanged.
         If FileName <> "" Then
             TablesPath = FilePath

@@ -37,7 +37,7 @@ Public Class CXSetup
     Private FontPath As String = "fonts\"
     Private StdSourcePath As String = "cxfw\"
     Private CuSourcePath As String = "cust\"
-    ' GetFullPath leaves "C:\cxfw\" as it is on Windows and makes it absolute where C: is a folder.
+    ' "C:\cxfw\" on Windows; where C: is a folder of the current one (Mono), the same made absolute.
     Private DestinPath As String = Path.GetFullPath("C:\cxfw") + "\"
     Private xf As String = ""
     ''' <summary>
