@@ -82,12 +82,18 @@ Public Class CX4Tests
         Dialogs.Answer(Path.Combine(Dir, "in.txt"), AddressOf Form.BtnSource.PerformClick)
         Assert.Equal(Path.Combine(Dir, "in.txt"), Form.SourceBox.Text)
         Assert.Equal(Path.Combine(Dir, "in.000"), Form.DestinBox.Text)
+        Dialogs.Answer(Nothing, AddressOf Form.TableNameToolStripMenuItem.PerformClick, cancel:=True)
+        Assert.Equal("", Form.ConvStepAtoGBox.Text)
     End Sub
 
     <Fact>
     Public Sub DestinationDialogFillsDestination()
         Dialogs.Answer(Path.Combine(Dir, "out.bin"), AddressOf Form.DestinationToolStripMenuItem.PerformClick)
         Assert.Equal(Path.Combine(Dir, "out.bin"), Form.DestinBox.Text)
+        Form.DestinBox.Text = Path.Combine(Dir, "typed.bin")
+        Dialogs.Answer(Nothing, AddressOf Form.DestinationToolStripMenuItem.PerformClick, cancel:=True)
+        Dialogs.Answer(Nothing, AddressOf Form.BtnDestin.PerformClick, cancel:=True)
+        Assert.Equal(Path.Combine(Dir, "typed.bin"), Form.DestinBox.Text)
     End Sub
 
     <Fact>
@@ -95,11 +101,14 @@ Public Class CX4Tests
         WriteTables("ta", "*" & vbLf)
         Dialogs.Answer(Path.Combine(Dir, "t.ta"), AddressOf Form.TableNameToolStripMenuItem.PerformClick)
         Assert.Equal(Path.Combine(Dir, "t"), Form.ConvStepAtoGBox.Text)
+        Dialogs.Answer(Nothing, AddressOf Form.BtnSource.PerformClick, cancel:=True)
+        Assert.Equal("", Form.SourceBox.Text & Form.DestinBox.Text)
     End Sub
 
     <Fact>
     Public Sub LoadAsksForSetAndLoadsBlocksAndTables()
-        WriteTables("tr", Block(Function(v) 0), "ta", "'a'/'b'." & vbLf & "*" & vbLf)
+        ' Each file's last line is a comment with no line end.
+        WriteTables("tr", Block(Function(v) 0) & "; rules", "ta", "'a'/'b'." & vbLf & "*" & vbLf & "; end")
         Dialogs.Answer(Path.Combine(Dir, "t.ta"), AddressOf Form.LoadTablesToolStripMenuItem.PerformClick)
         Assert.Equal("Loading...OK", Form.TextBox1.Text)
         Assert.Equal("256", Form.TxTabRSz.Text)
@@ -149,16 +158,23 @@ Public Class CX4Tests
     End Sub
 
     <Fact>
-    Public Sub SearchSelectsEachMatchInTurn()
+    Public Sub SearchSelectsEachMatchInTurnAndNothingWhenNoneIsLeft()
         Form.TextBox1.Text = "one two one"
         Form.TBSearch.Text = "one"
         Dim starts As New List(Of Integer)
-        For n = 1 To 3
+        For n = 1 To 2
             Form.BtnSearch.PerformClick()
             starts.Add(Form.TextBox1.SelectionStart)
         Next
-        Assert.Equal({0, 8, 0}, starts)
+        Assert.Equal({0, 8}, starts)
         Assert.Equal(3, Form.TextBox1.SelectionLength)
+        Form.BtnSearch.PerformClick()
+        Assert.Equal(0, Form.TextBox1.SelectionLength)
+        Form.BtnSearch.PerformClick()
+        Assert.Equal({0, 3}, {Form.TextBox1.SelectionStart, Form.TextBox1.SelectionLength})
+        Form.TBSearch.Text = "three"
+        Form.BtnSearch.PerformClick()
+        Assert.Equal(0, Form.TextBox1.SelectionLength)
     End Sub
 
     <Fact>

@@ -637,7 +637,8 @@ Partial Public Class CX4
         With OpenFileDialog1
             .Filter = "All (*.*)|*.*"
             .FilterIndex = 1
-            .ShowDialog()
+            ' Cancel leaves both boxes unchanged: the shared dialog may still hold a table path.
+            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         End With
         SourceFile = OpenFileDialog1.FileName
         ' A FileName still equal to "OpenFileDialog1" is taken to mean nothing was picked, and
@@ -655,7 +656,7 @@ Partial Public Class CX4
 
     Private Sub DestinationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DestinationToolStripMenuItem.Click
         'Open savedialog and set name of destination file
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         s = SaveFileDialog1.FileName
         t = SaveFileDialog1.InitialDirectory
         DestinBox.Text = s
@@ -673,7 +674,8 @@ Partial Public Class CX4
             ' call. "*.t?" matches extensions of "t" plus one character.
             .Filter = "t? format (*.t?)|*.t?"
             .FilterIndex = 1
-            .ShowDialog() 'Zeige den Dialog an
+            ' Cancel leaves the table fields unchanged: the shared dialog may still hold a source path.
+            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub 'Zeige den Dialog an
         End With
         myfile = OpenFileDialog1.FileName
         SplitFileName(myfile)

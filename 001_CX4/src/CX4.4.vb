@@ -220,7 +220,7 @@ If y > Asc("_") Then ErrMsg = "Code error"
 				Case Asc(";") 'Comment?
 					' The loop stops on the LF itself and Next steps past it, so the &HA case
 					' never sees it. The line count is therefore raised here.
-					Do While TableBuffer(CurLBufPos) <> &HA 'scan line ending
+					Do While CurLBufPos < TableBuffer.Length AndAlso TableBuffer(CurLBufPos) <> &HA 'scan line ending or file end
 						CurLBufPos += 1
 					Loop : CurTableLine += 1
 				Case Asc("0") 'Byte HEX value?
@@ -304,7 +304,7 @@ If y > Asc("_") Then ErrMsg = "Code error"
 
 			Select Case y
 				Case Asc(";") 'Comment?
-					Do While TableBuffer(CurLBufPos) <> &HA 'scan line ending
+					Do While CurLBufPos < TableBuffer.Length AndAlso TableBuffer(CurLBufPos) <> &HA 'scan line ending or file end
 						CurLBufPos += 1
 					Loop : CurTableLine += 1
 				Case Asc("0") 'Byte HEX value?

@@ -923,9 +923,8 @@ NoDataHere:     TextBox1.Text = "No data in buffer"
     End Sub
 
     Private Sub BtnDestin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDestin.Click
-        ' DestinBox takes whatever FileName holds once the dialog closes, whichever button closed
-        ' it.
-        SaveFileDialog1.ShowDialog()
+        ' Cancel leaves DestinBox unchanged.
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         s = SaveFileDialog1.FileName
         t = SaveFileDialog1.InitialDirectory
         DestinBox.Text = s

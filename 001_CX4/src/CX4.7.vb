@@ -12,8 +12,10 @@ Partial Public Class CX4
         SearchStart = SearchStart + 1
 
         SearchHit = InStr(SearchStart, TextBox1.Text, SearchStr)
+        ' With no (further) match nothing is selected, and the next search starts again at the top.
         If SearchHit = 0 Then
-            SearchHit = 1
+            SearchStart = 0 : TextBox1.SelectionLength = 0
+            Exit Sub
         End If
 
         ' InStr is 1-based and SelectionStart is 0-based, so a hit at 5 selects from index 4.
