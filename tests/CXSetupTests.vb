@@ -162,10 +162,12 @@ Public Class CXSetupTests
     End Sub
 
     <Fact>
-    Public Sub CustomerFilesKeepTheUsersIniWhenAProfileExists()
+    Public Sub CustomerFilesKeepTheUsersIniWhenAProfileExistsAndNeedNoStartFolder()
         WriteMedia("C:\cxfw\cxfw.pro", "C:\cxfw\user.ini", "cust\user.ini", "cust\extra.txt")
+        Directory.Delete(MediaFile("cust\start"), True)
         Start()
         NextStep(2)
+        Assert.Contains("Custom Startmallar...Inga data i", Form.TextBox1.Text)
         Assert.Equal("C:\cxfw\user.ini", File.ReadAllText(Installed("user.ini")))
         Assert.Equal("cust\extra.txt", File.ReadAllText(Installed("extra.txt")))
         Assert.Equal("[Profile]" & vbCrLf & "Settingsfile=cx.ini" & vbCrLf, File.ReadAllText(Installed("cxfw.pro")))
@@ -255,6 +257,8 @@ Public Class CXSetupTests
     Public Sub SourceMenuPicksTheFolderOfTheStandardFiles()
         WriteMedia("other\cxfw.dot", "other\start\normal.dot", "other\dot\punkt.dotx")
         Start()
+        Dialogs.Answer(Nothing, AddressOf Form.SourceToolStripMenuItem.PerformClick, cancel:=True)
+        Assert.Equal(Media & "\cxfw\", Form.LSPath.Text)
         Form.FolderBrowserDialog1.SelectedPath = MediaFile("other")
         Dialogs.Answer(Nothing, AddressOf Form.SourceToolStripMenuItem.PerformClick)
         NextStep(2)

@@ -10,8 +10,8 @@ Imports Microsoft.Office.Interop
 ''' </summary>
 Public Class CXSetup
 
-    Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpSectionName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal lpSize As Long, ByVal lpFilename As String) As Long
-    Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpSectionName As String, ByVal lpKeyName As String, ByVal lpValue As String, ByVal lpFilename As String) As Long
+    Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpSectionName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal lpSize As Integer, ByVal lpFilename As String) As Integer
+    Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpSectionName As String, ByVal lpKeyName As String, ByVal lpValue As String, ByVal lpFilename As String) As Integer
 
     <DllImport("gdi32", EntryPoint:="AddFontResource")>
     Public Shared Function AddFontResource(ByVal lpFileName As String) As Integer
@@ -468,9 +468,10 @@ Public Class CXSetup
                         LMessage.Text = My.Settings.FinishedMsg
                         TextBox1.Text = TextBox1.Text + CrLf + "Installationen klar "
                         If LoadError = True Then
-                            ProgressBar1.Value = 100
+                            ProgressBar1.Value = 90
                             TextBox1.Text = TextBox1.Text + "men med Fel" + CrLf
                         Else
+                            ProgressBar1.Value = 100
                             TextBox1.Text = TextBox1.Text + "utan fel" + CrLf
                         End If
 
@@ -538,8 +539,13 @@ Public Class CXSetup
     Private Sub GetWordParam()
         ' A separate Word instance is started only to read its version, paths and active printer,
         ' and it is quit right away. CheckWord later refuses to continue while any WINWORD process
-        ' is running.
-        Dim WordApp As New Word.Application
+        ' is running. Without Word the instance cannot be made, and WordName tells so.
+        Dim WordApp As Word.Application
+        Try
+            WordApp = New Word.Application
+        Catch ex As COMException
+            WordName = "No Word found" : Exit Sub
+        End Try
 
 
         WordVersion = WordApp.Version
@@ -677,7 +683,7 @@ Public Class CXSetup
     End Sub
     Private Sub LoadCuStart()
         LoadLog = LoadLog + "Custom Startmallar..."
-        If My.Computer.FileSystem.DirectoryExists(BasePath + CuSourcePath) = True Then
+        If My.Computer.FileSystem.DirectoryExists(BasePath + CuSourcePath + "start\") = True Then
             ' Custom start templates go to the same cx\ folder as the standard ones. They run
             ' after LoadStartFiles, so same-named files replace the standard versions.
             My.Computer.FileSystem.CopyDirectory(BasePath + CuSourcePath + "start\", WordNormalTemplPath + "\cx\", True)
@@ -891,14 +897,14 @@ Public Class CXSetup
             Do While xf <> ""
                 ' One fontview window is started per file without waiting, and the user installs
                 ' each font from its window.
-                Dim winp As Integer = Shell("fontview.exe " + BasePath + "fonts\" + xf, AppWinStyle.NormalFocus, False, -1)
+                Dim winp As Integer = Shell("fontview.exe """ + BasePath + "fonts\" + xf + """", AppWinStyle.NormalFocus, False, -1)
                 xf = Dir()
             Loop
 
             ' "?tf" matches any three-letter extension ending in "tf", such as .ttf and .otf.
             xf = Dir(BasePath + "fonts\*.?tf", FileAttribute.Normal)
             Do While xf <> ""
-                Dim winp As Integer = Shell("fontview.exe " + BasePath + "fonts\" + xf, AppWinStyle.NormalFocus, False, -1)
+                Dim winp As Integer = Shell("fontview.exe """ + BasePath + "fonts\" + xf + """", AppWinStyle.NormalFocus, False, -1)
                 xf = Dir()
             Loop
 
@@ -917,7 +923,7 @@ Public Class CXSetup
             'its win7
 
             LoadLog = LoadLog + My.Settings.FontInstMsg4
-            Dim winp As Integer = Shell("explorer.exe " + BasePath + "fonts\", AppWinStyle.NormalNoFocus, False, -1)
+            Dim winp As Integer = Shell("explorer.exe """ + BasePath + "fonts""", AppWinStyle.NormalNoFocus, False, -1)
 
         End If
     End Sub
@@ -956,9 +962,9 @@ Public Class CXSetup
         ' case.
         SettingsFile = "                                 "
         Dim x As Long = GetPrivateProfileString("Profile", "Settingsfile", "", SettingsFile, 30, IniFileLoc + "\cxfw.pro")
-        ' A leading space means no settings file name came back from the profile, so neither
+        ' A leading space or NUL means no settings file name came back from the profile, so neither
         ' printer is written.
-        If Mid$(SettingsFile, 1, 1) = " " Then
+        If Mid$(SettingsFile, 1, 1) = " " Or Mid$(SettingsFile, 1, 1) = vbNullChar Then
             'Zeroprofile
             Exit Sub
         End If
@@ -1077,7 +1083,7 @@ Public Class CXSetup
     End Sub
 
     Private Sub SourceToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SourceToolStripMenuItem.Click
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         StdSourcePath = FolderBrowserDialog1.SelectedPath + "\"
         LSPath.Text = StdSourcePath
     End Sub

@@ -50,8 +50,8 @@ static const char *key_value(const char *line, const char *key)
     return *line == '=' ? line + 1 : NULL;
 }
 
-int64_t GetPrivateProfileStringA(const char *section, const char *key, const char *deflt,
-                                 char *buffer, int64_t size, const char *filename)
+uint32_t GetPrivateProfileStringA(const char *section, const char *key, const char *deflt,
+                                  char *buffer, uint32_t size, const char *filename)
 {
     char path[4096], line[4096];
     const char *found = deflt ? deflt : "";
@@ -66,15 +66,15 @@ int64_t GetPrivateProfileStringA(const char *section, const char *key, const cha
         if (v) { snprintf(value, sizeof value, "%s", v); found = value; break; }
     }
     if (file) fclose(file);
-    if (size <= 0) return 0;
+    if (size == 0) return 0;
     size_t length = strlen(found);
     if (length > (size_t)size - 1) length = (size_t)size - 1;
     memcpy(buffer, found, length);
     buffer[length] = 0;
-    return (int64_t)length;
+    return (uint32_t)length;
 }
 
-int64_t WritePrivateProfileStringA(const char *section, const char *key, const char *value,
+int32_t WritePrivateProfileStringA(const char *section, const char *key, const char *value,
                                    const char *filename)
 {
     char path[4096], line[4096];
