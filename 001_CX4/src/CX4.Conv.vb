@@ -150,7 +150,7 @@ Partial Public Class CX4
 
                             ' QCod operands are row (1-based), maximum length, operator and value.
                             ' The operator is "=", "#", "<" or ">" as ASCII 61, 35, 60, 62. A
-                            ' value of 255 means PlCod or MiCod and a class mask follow instead.
+                            ' value of Cod means PlCod or MiCod and a class mask follow instead.
                             ' Capture stops early at the first byte failing the test, and the rule
                             ' still goes on even with nothing captured. Example: length 3, "#", 32
                             ' on "ab c" captures "ab".
@@ -166,7 +166,7 @@ Partial Public Class CX4
                                 o = TabX(TabXIdxArr(j) + k)
                                 k += 1
                                 x = TabX(TabXIdxArr(j) + k)
-                                If x <> 255 Then
+                                If x <> Cod Then
                                     Select Case o
                                         Case 61 ' "="
                                             Do While QLength
@@ -262,7 +262,7 @@ Partial Public Class CX4
                                 o = TabX(TabXIdxArr(j) + k)
                                 k += 1
                                 x = TabX(TabXIdxArr(j) + k)
-                                If x <> 255 Then
+                                If x <> Cod Then
                                     Select Case o
                                         Case 61 ' "="
                                             Do While RLength
@@ -419,7 +419,7 @@ Executed: Next i ' Next byte in buf
 	End Sub
 
     ''' <summary>
-    ''' Writes the output part of rule j, which follows EoS and ends at 255 EoL. Each command writes
+    ''' Writes the output part of rule j, which follows EoS and ends at Cod EoL. Each command writes
     ''' at l and the shared l += 1 below moves past it. Commands that write several bytes or none
     ''' step l back or jump to NoMatch to keep the count right.
     ''' </summary>
@@ -431,7 +431,7 @@ Executed: Next i ' Next byte in buf
 
         Do While True ' Next command
             x = TabX(TabXIdxArr(j) + k)
-            If x = 255 Then
+            If x = Cod Then
                 k += 1
                 x = TabX(TabXIdxArr(j) + k)
                 Select Case x
@@ -447,7 +447,7 @@ Nxt:                    'Skip to endkey in case log fail
                         Do
                             k += 1
                             x = TabX(TabXIdxArr(j) + k)
-                            If x = 255 Then
+                            If x = Cod Then
                                 k += 1
                                 y = TabX(TabXIdxArr(j) + k)
                                 If y = OCod Then GoTo NoMatch
@@ -541,7 +541,7 @@ Nxt:                    'Skip to endkey in case log fail
                         o = TabX(TabXIdxArr(j) + k)
                         k += 1
                         x = TabX(TabXIdxArr(j) + k)
-                        If x <> 255 Then
+                        If x <> Cod Then
                             Select Case o
                                 Case 61 ' "="
                                     Do While RLength
@@ -925,9 +925,7 @@ NoDataHere:     TextBox1.Text = "No data in buffer"
     Private Sub BtnDestin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDestin.Click
         ' Cancel leaves DestinBox unchanged.
         If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
-        s = SaveFileDialog1.FileName
-        t = SaveFileDialog1.InitialDirectory
-        DestinBox.Text = s
+        DestinBox.Text = SaveFileDialog1.FileName
     End Sub
 
     ''' <summary>
