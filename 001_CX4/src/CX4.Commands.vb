@@ -657,9 +657,7 @@ Partial Public Class CX4
     Private Sub DestinationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DestinationToolStripMenuItem.Click
         'Open savedialog and set name of destination file
         If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
-        s = SaveFileDialog1.FileName
-        t = SaveFileDialog1.InitialDirectory
-        DestinBox.Text = s
+        DestinBox.Text = SaveFileDialog1.FileName
     End Sub
 
 
@@ -667,7 +665,6 @@ Partial Public Class CX4
         GetTableName()
     End Sub
     Private Sub GetTableName()
-        Dim myfile As String
         'Open filedialog and select conversion tables
         With OpenFileDialog1
             ' OpenFileDialog1 is shared with GetSourceName, so the filter is set again on each
@@ -677,8 +674,7 @@ Partial Public Class CX4
             ' Cancel leaves the table fields unchanged: the shared dialog may still hold a source path.
             If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub 'Zeige den Dialog an
         End With
-        myfile = OpenFileDialog1.FileName
-        SplitFileName(myfile)
+        SplitFileName(OpenFileDialog1.FileName)
         ' An empty FileName means the chosen path had no separator, and the table fields are then
         ' left unchanged.
         If FileName <> "" Then

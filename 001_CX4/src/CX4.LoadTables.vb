@@ -203,8 +203,7 @@ y = TableBuffer(CurLBufPos)
 If (y > 48) And (y < 58) Then
 	z = TableBuffer(CurLBufPos + 1)
 	If (z > 47) And (z < 58) Then
-		w = CStr(Chr(y)) & CStr(Chr(z))
-		y = Convert.ToSByte(w, 10)
+		y = Convert.ToSByte(Chr(y) & Chr(z), 10)
 		CurLBufPos += 1
 	Else
 		y = y And &HF
@@ -289,8 +288,7 @@ y = TableBuffer(CurLBufPos)
 If (y > 48 And y < 58) Then
 	z = TableBuffer(CurLBufPos + 1) 'check next char
 	If (z > 47 And z < 58) Then 'is it numberic 0..9
-		w = CStr(Chr(y)) & CStr(Chr(z))
-		y = Convert.ToSByte(w, 10)
+		y = Convert.ToSByte(Chr(y) & Chr(z), 10)
 		CurLBufPos += 1
 	Else
 		y = y And &HF
