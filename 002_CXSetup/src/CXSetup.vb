@@ -811,14 +811,12 @@ Public Class CXSetup
 
     Private Sub AutoInstPrinters()
 
-        i = CheckedListBox1.CheckedItems.Count
         For i = 0 To CheckedListBox1.CheckedItems.Count - 1
             SelectedPrinter = CheckedListBox1.CheckedItems(i).ToString
 
             ' CheckedIndices(i) and CheckedItems(i) list the same entry, so j is this printer's
             ' position in the full list and selects its InfList entry.
             j = CheckedListBox1.CheckedIndices(i)
-            s = InfList(j)
             ' Each checked printer is installed from BasePath\print\<InfList>.inf on port lpt1:,
             ' using the list text as the model name. Shell does not wait, so the printer may not
             ' exist yet when this returns. That is why step 5 polls AutoCheckPrinters.
@@ -836,7 +834,6 @@ Public Class CXSetup
     Public Sub AutoCheckPrinters()
         PtrFound = False
         PtrCount = 0
-        i = CheckedListBox1.CheckedItems.Count
         For i = 0 To CheckedListBox1.CheckedItems.Count - 1
             SelectedPrinter = CheckedListBox1.CheckedItems(i).ToString
             For Each pkInstalledPrinters In PrinterSettings.InstalledPrinters
@@ -855,7 +852,7 @@ Public Class CXSetup
 
             For i = 0 To CheckedListBox1.CheckedItems.Count - 1
                 SelectedPrinter = CheckedListBox1.CheckedItems(i).ToString
-                j = Shell("rundll32 printui.dll PrintUIEntry /e /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
+                Shell("rundll32 printui.dll PrintUIEntry /e /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
                 LoadLog = LoadLog + "Skrivare " + SelectedPrinter + " checkad" + CrLf
             Next
         End If
@@ -866,7 +863,7 @@ Public Class CXSetup
         For i = 0 To CheckedListBox1.CheckedItems.Count - 1
             SelectedPrinter = CheckedListBox1.CheckedItems(i).ToString
             'rundll32 printui.dll PrintUIEntry /p /n "Brailler HP285 (BASIC) 1.0"
-            j = Shell("rundll32 printui.dll PrintUIEntry /p /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
+            Shell("rundll32 printui.dll PrintUIEntry /p /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
             LoadLog = LoadLog + "Skrivare " + SelectedPrinter + " checkad" + CrLf
         Next
 
@@ -876,7 +873,7 @@ Public Class CXSetup
 
         LoadLog = LoadLog + "Ctrl-panelen/skrivare öppnas" + CrLf
         LoadLog = LoadLog + "Installera skrivare och avsluta Ctrl-panelen" + CrLf
-        Dim winp As Integer = Shell("control.exe printers", AppWinStyle.MinimizedFocus, False, -1)
+        Shell("control.exe printers", AppWinStyle.MinimizedFocus, False, -1)
 
     End Sub
 
@@ -888,7 +885,7 @@ Public Class CXSetup
         If Val(Mid$(OSVersion, 1, 3)) < 6 Then
             'It is XP
             LoadLog = LoadLog + My.Settings.FontInstMsg3
-            Dim winp As Integer = Shell("control.exe fonts", AppWinStyle.MinimizedFocus, False, -1)
+            Shell("control.exe fonts", AppWinStyle.MinimizedFocus, False, -1)
 
         Else
             'its win 7
@@ -897,14 +894,14 @@ Public Class CXSetup
             Do While xf <> ""
                 ' One fontview window is started per file without waiting, and the user installs
                 ' each font from its window.
-                Dim winp As Integer = Shell("fontview.exe """ + BasePath + "fonts\" + xf + """", AppWinStyle.NormalFocus, False, -1)
+                Shell("fontview.exe """ + BasePath + "fonts\" + xf + """", AppWinStyle.NormalFocus, False, -1)
                 xf = Dir()
             Loop
 
             ' "?tf" matches any three-letter extension ending in "tf", such as .ttf and .otf.
             xf = Dir(BasePath + "fonts\*.?tf", FileAttribute.Normal)
             Do While xf <> ""
-                Dim winp As Integer = Shell("fontview.exe """ + BasePath + "fonts\" + xf + """", AppWinStyle.NormalFocus, False, -1)
+                Shell("fontview.exe """ + BasePath + "fonts\" + xf + """", AppWinStyle.NormalFocus, False, -1)
                 xf = Dir()
             Loop
 
@@ -918,12 +915,12 @@ Public Class CXSetup
         If Val(Mid$(OSVersion, 1, 3)) < 6 Then
             'It is XP
             LoadLog = LoadLog + My.Settings.FontInstMsg3
-            Dim winp As Integer = Shell("control.exe fonts", AppWinStyle.MinimizedFocus, False, -1)
+            Shell("control.exe fonts", AppWinStyle.MinimizedFocus, False, -1)
         Else
             'its win7
 
             LoadLog = LoadLog + My.Settings.FontInstMsg4
-            Dim winp As Integer = Shell("explorer.exe """ + BasePath + "fonts""", AppWinStyle.NormalNoFocus, False, -1)
+            Shell("explorer.exe """ + BasePath + "fonts""", AppWinStyle.NormalNoFocus, False, -1)
 
         End If
     End Sub
@@ -961,7 +958,7 @@ Public Class CXSetup
         ' same file LoadCuFiles and LoadProfile place in DestinPath, because Windows paths ignore
         ' case.
         SettingsFile = "                                 "
-        Dim x As Long = GetPrivateProfileString("Profile", "Settingsfile", "", SettingsFile, 30, IniFileLoc + "\cxfw.pro")
+        GetPrivateProfileString("Profile", "Settingsfile", "", SettingsFile, 30, IniFileLoc + "\cxfw.pro")
         ' A leading space or NUL means no settings file name came back from the profile, so neither
         ' printer is written.
         If Mid$(SettingsFile, 1, 1) = " " Or Mid$(SettingsFile, 1, 1) = vbNullChar Then
@@ -970,13 +967,13 @@ Public Class CXSetup
         End If
 
         If CurStdPrinter <> "" Then
-            x = WritePrivateProfileString("Printers", "StdPtr", CurStdPrinter, IniFileLoc + "\" + SettingsFile)
+            WritePrivateProfileString("Printers", "StdPtr", CurStdPrinter, IniFileLoc + "\" + SettingsFile)
             LoadLog = LoadLog + "Standardskrivare " + CurStdPrinter + CrLf
 
         End If
 
         If CurBrlPrinter <> "" Then
-            x = WritePrivateProfileString("Printers", "BraPtr1", CurBrlPrinter, IniFileLoc + "\" + SettingsFile)
+            WritePrivateProfileString("Printers", "BraPtr1", CurBrlPrinter, IniFileLoc + "\" + SettingsFile)
             LoadLog = LoadLog + "Punktskrivare " + CurBrlPrinter + CrLf
 
         End If
@@ -1057,12 +1054,11 @@ Public Class CXSetup
 
         PtrFound = False
         PtrCount = 0
-        i = CheckedListBox1.Items.Count
         For i = 0 To CheckedListBox1.Items.Count - 1
             SelectedPrinter = CheckedListBox1.Items(i).ToString
             For Each pkInstalledPrinters In PrinterSettings.InstalledPrinters
                 If pkInstalledPrinters = SelectedPrinter Then
-                    j = Shell("rundll32 printui.dll PrintUIEntry /dl /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
+                    Shell("rundll32 printui.dll PrintUIEntry /dl /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
                     LoadLog = LoadLog + SelectedPrinter + CrLf
                     PtrCount = PtrCount + 1
                 End If
@@ -1076,7 +1072,7 @@ Public Class CXSetup
 
             For i = 0 To CheckedListBox1.CheckedItems.Count - 1
                 SelectedPrinter = CheckedListBox1.CheckedItems(i).ToString
-                j = Shell("rundll32 printui.dll PrintUIEntry /e /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
+                Shell("rundll32 printui.dll PrintUIEntry /e /n """ + SelectedPrinter + """", AppWinStyle.MaximizedFocus, False, -1)
                 LoadLog = LoadLog + "Skrivare " + SelectedPrinter + " checkad" + CrLf
             Next
         End If
